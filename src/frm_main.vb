@@ -20,6 +20,13 @@ Public Class frm_main
         AddHandler MyBase.Load, AddressOf frm_main_Load
     End Sub
 
+    Private Sub frm_main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        objApp = New AppMessage2.cAppMessager
+        objApp.Register("proxcode", CreatingThread)
+        ' The Designer places the window off-screen.
+        CenterToScreen()
+    End Sub
+
     'clear the screen when new site code is entered
     Private Sub cmd_new_calculate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_new_calculate.Click
         'Calculation button and all functions
@@ -46,7 +53,9 @@ Public Class frm_main
         End If
         ' make sure site code is between 0 - 255
 
-        If Not IsNumeric(txt_Site_code.Text) Or Not IsNumeric(txt_card_number.Text) Then
+        If txt_Site_code.Text = "" Or txt_card_number.Text = "" Then
+            ' An empty box keeps its own message from above.
+        ElseIf Not IsNumeric(txt_Site_code.Text) Or Not IsNumeric(txt_card_number.Text) Then
             result = "Please use numbers only."
         Else
             ' With late binding, comparing Text to a number converts the text to a number.
@@ -414,7 +423,9 @@ Public Class frm_main
             ElseIf txt_card_number.ToString.Length <> 41 Then
                 result = "Keypad Pin must be 5 Characters"
             End If
-            If Not IsNumeric(txt_Site_code.Text) Or Not IsNumeric(txt_card_number.Text) Then
+            If txt_Site_code.Text = "" Or txt_card_number.Text = "" Then
+                ' An empty box keeps its own message from above.
+            ElseIf Not IsNumeric(txt_Site_code.Text) Or Not IsNumeric(txt_card_number.Text) Then
                 result = "Please use numbers only."
             Else
                 If txt_Site_code.Text > 255 And txt_Site_code.Text < 1000 Then
