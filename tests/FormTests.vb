@@ -49,7 +49,8 @@ Public Class FormTests
         Loop
     End Sub
 
-    ' Starts proxcode.exe and waits until it answers "version", so that it has registered.
+    ' Starts proxcode.exe and waits until it answers "version", so that it has registered. A version
+    ' sent before that is dropped, so it is sent again, but seldom enough that it is answered once.
     Private Function StartProxcode() As Process
         ' xunit may run the tests from a shadow copy, so proxcode.exe is taken from the test's own folder.
         Dim exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "proxcode.exe")
@@ -58,7 +59,7 @@ Public Class FormTests
         Dim deadline As Date = Now.AddSeconds(60)
         Do While replies.Count = 0 And Now < deadline
             objUC.SendAppMessage("proxcode", "version")
-            WaitForReplies(1, 1)
+            WaitForReplies(1, 3)
         Loop
         If replies.Count = 0 Then proxcode.Kill()
         Assert.Contains("proxcode: 1.0.0 0002", replies)
@@ -89,6 +90,7 @@ Public Class FormTests
                             frm.cmd_new_calculate.PerformClick()
                             Assert.Equal("03E763230000", frm.txt_m1_usercode.Text)
                             Assert.Equal("", frm.Label6.Text)
+                            Assert.True(Screen.PrimaryScreen.Bounds.IntersectsWith(frm.Bounds))
                         End Using
                     End Sub)
     End Sub
@@ -193,10 +195,15 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub Exit_from_UC_ends_the_program()
+    Public Sub Another_process_gets_answers_and_exit_ends_the_program()
         OnOwnThread(Sub()
                         Dim proxcode As Process = StartProxcode()
                         Try
+                            replies.Clear()
+                            objUC.SendAppMessage("proxcode", "24345457")
+                            objUC.SendAppMessage("proxcode", "abc45457")
+                            WaitForReplies(3, 20)
+                            Assert.Equal({"proxcode: 03E763230000", "proxcode: ", "proxcode: Please use numbers only."}, replies)
                             objUC.SendAppMessage("proxcode", "exit")
                             Assert.True(proxcode.WaitForExit(20000))
                         Finally
