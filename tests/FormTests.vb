@@ -49,22 +49,28 @@ Public Class FormTests
         Loop
     End Sub
 
-    ' Starts proxcode.exe and waits until it answers "version", so that it has registered. A version
-    ' sent before that is dropped, so it is sent again, but seldom enough that it is answered once.
-    Private Function StartProxcode() As Process
-        ' xunit may run the tests from a shadow copy, so proxcode.exe is taken from the test's own folder.
-        Dim exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "proxcode.exe")
-        Dim proxcode As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
-        RegisterUC()
-        Dim deadline As Date = Now.AddSeconds(60)
-        Do While replies.Count = 0 And Now < deadline
-            objUC.SendAppMessage("proxcode", "version")
-            WaitForReplies(1, 3)
-        Loop
-        If replies.Count = 0 Then proxcode.Kill()
-        Assert.Contains("proxcode: 1.0.0 0002", replies)
-        Return proxcode
-    End Function
+    ' Starts proxcode.exe on a thread of its own, waits until it answers "version", so that it has
+    ' registered, and hands it to body; ends it if it still runs after. A version sent before
+    ' registration is dropped, so it is sent again, but seldom enough that it is answered once.
+    Private Sub WithProxcode(ByVal body As Action(Of Process))
+        OnOwnThread(Sub()
+                        ' xunit may run the tests from a shadow copy, so proxcode.exe is taken from the test's own folder.
+                        Dim exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "proxcode.exe")
+                        Dim proxcode As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
+                        Try
+                            RegisterUC()
+                            Dim deadline As Date = Now.AddSeconds(60)
+                            Do While replies.Count = 0 And Now < deadline
+                                objUC.SendAppMessage("proxcode", "version")
+                                WaitForReplies(1, 3)
+                            Loop
+                            Assert.Contains("proxcode: 1.0.0 0002", replies)
+                            body(proxcode)
+                        Finally
+                            If Not proxcode.HasExited Then proxcode.Kill()
+                        End Try
+                    End Sub)
+    End Sub
 
     ' Answers the next message box with the given button once it shows.
     Private Shared Sub AnswerNextMessageBox(ByVal answer As DialogResult)
@@ -81,51 +87,28 @@ Public Class FormTests
         timer.Start()
     End Sub
 
-    <Fact>
-    Public Sub Calculate_gives_the_user_code()
-        OnOwnThread(Sub()
-                        Using frm As frm_main = ShownForm()
-                            frm.txt_Site_code.Text = "243"
-                            frm.txt_card_number.Text = "45457"
-                            frm.cmd_new_calculate.PerformClick()
-                            Assert.Equal("03E763230000", frm.txt_m1_usercode.Text)
-                            Assert.Equal("", frm.Label6.Text)
-                            Assert.True(Screen.PrimaryScreen.Bounds.IntersectsWith(frm.Bounds))
-                        End Using
-                    End Sub)
-    End Sub
-
+    ' Each row: the boxes as typed, then the site code box, the user code box and Label6 after Calculate.
     <Theory>
-    <InlineData("900", "099", "02C763230000", "The site code has been changed.")>
-    <InlineData("000", "000", "020163230000", "")>
-    Public Sub Calculate_rewrites_high_site_codes_and_takes_zero(ByVal site As String, ByVal shown As String, ByVal code As String, ByVal note As String)
+    <InlineData("243", "45457", "243", "03E763230000", "")>
+    <InlineData("900", "45457", "099", "02C763230000", "The site code has been changed.")>
+    <InlineData("000", "45457", "000", "020163230000", "")>
+    <InlineData("", "45457", "", "Please enter the Site Code", "")>
+    <InlineData("243", "", "243", "Please enter the Keypad Pin", "")>
+    <InlineData("24", "45457", "24", "Site Code must be 3 Characters", "")>
+    <InlineData("243", "4545", "243", "Keypad Pin must be 5 Characters", "")>
+    <InlineData("abc", "45457", "abc", "Please use numbers only.", "")>
+    <InlineData("1000", "45457", "1000", "Site code should be less than 255", "")>
+    <InlineData("-12", "45457", "-12", "Site code should be > than 255", "")>
+    Public Sub Calculate_gives_the_user_code(ByVal site As String, ByVal card As String, ByVal shown As String, ByVal code As String, ByVal note As String)
         OnOwnThread(Sub()
                         Using frm As frm_main = ShownForm()
+                            Assert.True(Screen.PrimaryScreen.Bounds.IntersectsWith(frm.Bounds))
                             frm.txt_Site_code.Text = site
-                            frm.txt_card_number.Text = "45457"
+                            frm.txt_card_number.Text = card
                             frm.cmd_new_calculate.PerformClick()
                             Assert.Equal(shown, frm.txt_Site_code.Text)
                             Assert.Equal(code, frm.txt_m1_usercode.Text)
                             Assert.Equal(note, frm.Label6.Text)
-                        End Using
-                    End Sub)
-    End Sub
-
-    <Theory>
-    <InlineData("", "45457", "Please enter the Site Code")>
-    <InlineData("243", "", "Please enter the Keypad Pin")>
-    <InlineData("24", "45457", "Site Code must be 3 Characters")>
-    <InlineData("243", "4545", "Keypad Pin must be 5 Characters")>
-    <InlineData("abc", "45457", "Please use numbers only.")>
-    <InlineData("1000", "45457", "Site code should be less than 255")>
-    <InlineData("-12", "45457", "Site code should be > than 255")>
-    Public Sub Calculate_explains_bad_input(ByVal site As String, ByVal card As String, ByVal message As String)
-        OnOwnThread(Sub()
-                        Using frm As frm_main = ShownForm()
-                            frm.txt_Site_code.Text = site
-                            frm.txt_card_number.Text = card
-                            frm.cmd_new_calculate.PerformClick()
-                            Assert.Equal(message, frm.txt_m1_usercode.Text)
                         End Using
                     End Sub)
     End Sub
@@ -196,33 +179,23 @@ Public Class FormTests
 
     <Fact>
     Public Sub Another_process_gets_answers_and_exit_ends_the_program()
-        OnOwnThread(Sub()
-                        Dim proxcode As Process = StartProxcode()
-                        Try
-                            replies.Clear()
-                            objUC.SendAppMessage("proxcode", "24345457")
-                            objUC.SendAppMessage("proxcode", "abc45457")
-                            WaitForReplies(3, 20)
-                            Assert.Equal({"proxcode: 03E763230000", "proxcode: ", "proxcode: Please use numbers only."}, replies)
-                            objUC.SendAppMessage("proxcode", "exit")
-                            Assert.True(proxcode.WaitForExit(20000))
-                        Finally
-                            If Not proxcode.HasExited Then proxcode.Kill()
-                        End Try
-                    End Sub)
+        WithProxcode(Sub(proxcode)
+                         replies.Clear()
+                         objUC.SendAppMessage("proxcode", "24345457")
+                         objUC.SendAppMessage("proxcode", "abc45457")
+                         WaitForReplies(3, 20)
+                         Assert.Equal({"proxcode: 03E763230000", "proxcode: ", "proxcode: Please use numbers only."}, replies)
+                         objUC.SendAppMessage("proxcode", "exit")
+                         Assert.True(proxcode.WaitForExit(20000))
+                     End Sub)
     End Sub
 
     <Fact>
     Public Sub EXIT_button_ends_the_program()
-        OnOwnThread(Sub()
-                        Dim proxcode As Process = StartProxcode()
-                        Try
-                            ' EXIT has the lowest tab index, so it holds the focus when the window opens.
-                            Process.Start("xdotool", "search --sync --name ""M1 Prox Code Calculator"" windowfocus --sync key space").WaitForExit()
-                            Assert.True(proxcode.WaitForExit(20000))
-                        Finally
-                            If Not proxcode.HasExited Then proxcode.Kill()
-                        End Try
-                    End Sub)
+        WithProxcode(Sub(proxcode)
+                         ' EXIT has the lowest tab index, so it holds the focus when the window opens.
+                         Process.Start("xdotool", "search --sync --name ""M1 Prox Code Calculator"" windowfocus --sync key space").WaitForExit()
+                         Assert.True(proxcode.WaitForExit(20000))
+                     End Sub)
     End Sub
 End Class
