@@ -60,9 +60,9 @@ Public Class frm_main
         Else
             ' With late binding, comparing Text to a number converts the text to a number.
             ' IsNumeric above has already ensured it will convert.
-            If txt_Site_code.Text > 255 And txt_Site_code.Text < 1000 Then
-                ' Site codes 256 to 999 are replaced by 999 minus the value, and the box is
-                ' rewritten with the new code. For example, 900 becomes 99 and is shown as 099.
+            If txt_Site_code.Text > 743 And txt_Site_code.Text < 1000 Then
+                ' Site codes 744 to 999 are replaced by 999 minus the value, 255 down to 0, and the
+                ' box is rewritten with the new code. For example, 900 becomes 99 and is shown as 099.
                 txt_Site_code.Text = CStr(999 - txt_Site_code.Text)
                 Label6.Text = "The site code has been changed."
                 'this is for entering the site code between 1000 and 999 09/09/97
@@ -77,15 +77,14 @@ Public Class frm_main
             ElseIf txt_Site_code.Text <= 0 Then
                 result = "Site code should be > than 255"
             End If
+            If txt_card_number.Text > 65535 Then result = "Keypad Pin should be less than 65536"
         End If
 
         ' result stays Nothing when no check set a message, and VB's = treats Nothing as equal to
         ' "", so this branch runs only for accepted input.
         If result = "" Then
             If flag = "YES" Then
-                ' DecToBin returns an empty string for 0, because its loop never runs and no
-                ' padding branch covers length 0. A zero site code is therefore spelled out here
-                ' as 8 zero bits.
+                ' A zero site code is spelled out here as 8 zero bits.
                 binary_site_code = "00000000"
             Else
                 binary_site_code = DecToBin(txt_Site_code.Text, 1)
@@ -222,13 +221,15 @@ Public Class frm_main
     End Sub
     ''' <summary>
     ''' Converts a whole number to its binary digits, most significant first. b = 1 left-pads to 8
-    ''' digits and b = 2 to 16. Longer results are returned unpadded, and 0 gives "". Example:
-    ''' DecToBin(243, 1) gives 11110011.
+    ''' digits and b = 2 to 16. Longer results are returned unpadded. Example: DecToBin(243, 1)
+    ''' gives 11110011.
     ''' </summary>
     Function DecToBin(ByVal d As Object, ByVal b As Object) As Object
         'c is used for converting a decimal number to a binary number
         Dim c As Object = ""
         Dim result As String = ""
+        ' The loop below never runs for 0, so 0 starts as one digit and is padded like any other.
+        If d = 0 Then result = "0"
         While d > 0
             If d Mod 2 > 0 Then result = "1" + result Else result = "0" + result
             d = Int(d / 2)
@@ -428,7 +429,7 @@ Public Class frm_main
             ElseIf Not IsNumeric(txt_Site_code.Text) Or Not IsNumeric(txt_card_number.Text) Then
                 result = "Please use numbers only."
             Else
-                If txt_Site_code.Text > 255 And txt_Site_code.Text < 1000 Then
+                If txt_Site_code.Text > 743 And txt_Site_code.Text < 1000 Then
                     txt_Site_code.Text = CStr(999 - txt_Site_code.Text)
                     Label6.Text = "The site code has been changed."
                     'this is for entering the site code between 1000 and 999 09/09/97
@@ -443,6 +444,7 @@ Public Class frm_main
                 ElseIf txt_Site_code.Text <= 0 Then
                     result = "Site code should be > than 255"
                 End If
+                If txt_card_number.Text > 65535 Then result = "Keypad Pin should be less than 65536"
             End If
             If result = "" Then
                 If answer6 = "YES" Then

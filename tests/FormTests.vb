@@ -92,12 +92,14 @@ Public Class FormTests
     <InlineData("243", "45457", "243", "03E763230000", "")>
     <InlineData("900", "45457", "099", "02C763230000", "The site code has been changed.")>
     <InlineData("000", "45457", "000", "020163230000", "")>
+    <InlineData("243", "00000", "243", "01E600010000", "")>
     <InlineData("", "45457", "", "Please enter the Site Code", "")>
     <InlineData("243", "", "243", "Please enter the Keypad Pin", "")>
     <InlineData("24", "45457", "24", "Site Code must be 3 Characters", "")>
     <InlineData("243", "4545", "243", "Keypad Pin must be 5 Characters", "")>
     <InlineData("abc", "45457", "abc", "Please use numbers only.", "")>
-    <InlineData("1000", "45457", "1000", "Site code should be less than 255", "")>
+    <InlineData("500", "45457", "500", "Site code should be less than 255", "")>
+    <InlineData("243", "70000", "243", "Keypad Pin should be less than 65536", "")>
     <InlineData("-12", "45457", "-12", "Site code should be > than 255", "")>
     Public Sub Calculate_gives_the_user_code(ByVal site As String, ByVal card As String, ByVal shown As String, ByVal code As String, ByVal note As String)
         OnOwnThread(Sub()
@@ -166,13 +168,14 @@ Public Class FormTests
         OnOwnThread(Sub()
                         Using frm As frm_main = ShownForm()
                             RegisterUC()
-                            For Each request As String In {"version", "24345457", "90045457", "abc45457"}
+                            For Each request As String In {"version", "24345457", "90045457", "abc45457", "50045457", "24370000"}
                                 objUC.SendAppMessage("proxcode", request)
                             Next
-                            WaitForReplies(5, 20)
-                            Assert.Equal({"proxcode: 1.0.0 0002", "proxcode: 03E763230000", "proxcode: 02C763230000", "proxcode: ", "proxcode: Please use numbers only."}, replies)
-                            Assert.Equal("abc", frm.txt_Site_code.Text)
-                            Assert.Equal("45457", frm.txt_card_number.Text)
+                            WaitForReplies(9, 20)
+                            Assert.Equal({"proxcode: 1.0.0 0002", "proxcode: 03E763230000", "proxcode: 02C763230000", "proxcode: ", "proxcode: Please use numbers only.",
+                                          "proxcode: ", "proxcode: Site code should be less than 255", "proxcode: ", "proxcode: Keypad Pin should be less than 65536"}, replies)
+                            Assert.Equal("243", frm.txt_Site_code.Text)
+                            Assert.Equal("70000", frm.txt_card_number.Text)
                         End Using
                     End Sub)
     End Sub
