@@ -163,7 +163,7 @@ Public Class frm_main
         sc.Text = ""
         cn.Text = ""
         Label6.Text = ""
-        Dim N1, N2 As Integer
+        Dim N1, N2 As String
         Dim NewCard As String
         N1 = 0
         ' 48 is the 36-character "System.Windows.Forms.TextBox, Text: " prefix of m1.ToString plus
@@ -177,6 +177,9 @@ Public Class frm_main
         If m1.Text.Substring(0, 1) = "0" Then
             NewCard = m1.Text.Substring(1, 7)
             ' - this band code 12 digits no space.
+        Else
+            Label12.Text = "The M1 User Code must start with 0!"
+            Exit Sub
         End If
         If m1.Text.Substring(0, 1) = "0" And m1.Text.Substring(1, 1) = "0" Then
             NewCard = m1.Text.Substring(1, 7)
@@ -188,7 +191,11 @@ Public Class frm_main
 
         ' remove &H prefix if present
         If hexadecimal_string.StartsWith("&H") Then hexadecimal_string = hexadecimal_string.Substring(2)
-        Dim numeric_result As Long = Long.Parse(hexadecimal_string, Globalization.NumberStyles.HexNumber)
+        Dim numeric_result As Long
+        If Not Long.TryParse(hexadecimal_string, Globalization.NumberStyles.HexNumber, Nothing, numeric_result) Then
+            Label12.Text = "The M1 User Code must hold only the digits 0 to 9 and A to F!"
+            Exit Sub
+        End If
         NewCard = LongToBinary(numeric_result)
         ' LongToBinary returns "&B" plus 64 bits with a space after every 8, so bit i of the value
         ' sits at index 2 + i + i \ 8. The 26 meaningful bits are bits 38 to 63. Index 45 starts
@@ -203,9 +210,9 @@ Public Class frm_main
         End If
         sc.Text = N1
         N2 = BinaryToLong(NewCard.Substring(54, 18))
-        If N2 < 100000 And N2 > 9999 Then
+        If N2 < 10000 And N2 > 999 Then
             N2 = CStr("0" & N2 & "")
-        ElseIf N2 < 10000 And N2 > 999 Then
+        ElseIf N2 < 1000 And N2 > 99 Then
             N2 = CStr("00" & N2 & "")
         ElseIf N2 < 100 And N2 > 9 Then
             N2 = CStr("000" & N2 & "")

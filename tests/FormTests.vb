@@ -127,6 +127,11 @@ Public Class FormTests
                             frm.btn_Calculate_Card_Number.PerformClick()
                             Assert.Equal("The M1 User Code must be 12 digits long, no space!", frm.Label12.Text)
                             Assert.Equal("", frm.sc.Text)
+                            For Each wrong As String() In {({"13E763230000", "The M1 User Code must start with 0!"}), ({"0O3E76320000", "The M1 User Code must hold only the digits 0 to 9 and A to F!"})}
+                                frm.m1.Text = wrong(0)
+                                frm.btn_Calculate_Card_Number.PerformClick()
+                                Assert.Equal(wrong(1), frm.Label12.Text)
+                            Next
                         End Using
                     End Sub)
     End Sub
