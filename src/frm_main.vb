@@ -41,7 +41,7 @@ Public Class frm_main
         Dim HexResult As String
 
 
-        Dim flag, ResultofSiteCode As String
+        Dim flag, leading_parity, trailing_parity As String
         If txt_Site_code.Text = "" Then
             result = "Please enter the Site Code"
         ElseIf txt_card_number.Text = "" Then
@@ -112,9 +112,9 @@ Public Class frm_main
                 counter = counter + 1
             Loop
             If OneCount Mod 2 <> 0 Then
-                ResultofSiteCode = "1"
+                leading_parity = "1"
             Else
-                ResultofSiteCode = "0"
+                leading_parity = "0"
             End If
 
             ' The trailing bit is odd parity over the low 12 card bits. It is 1 when they hold an
@@ -126,14 +126,14 @@ Public Class frm_main
                 counter = counter + 1
             Loop
             If OneCount Mod 2 <> 0 Then
-                flag = "0"
+                trailing_parity = "0"
             Else
-                flag = "1"
+                trailing_parity = "1"
             End If
             ' The layout is parity, 8 site bits, 16 card bits, then parity: 26 bits when the site
             ' fits 8 bits and the card 16. Example: site 243 and card 45457 give 1 11110011
             ' 1011000110010001 1, which is hex 3E76323 and is shown as 03E763230000.
-            result = "" & ResultofSiteCode + "" + binary_site_code + "" + binary_card_number + "" + flag + ""
+            result = "" & leading_parity + "" + binary_site_code + "" + binary_card_number + "" + trailing_parity + ""
             Numeric_Result = BinaryToLong(result)
             ' ToString("X") gives no leading zeros. A 26-bit value is at most 3FFFFFF, 7 digits,
             ' so the padding below gives one leading 0, the 7 digits and four trailing zeros, 12
@@ -410,9 +410,9 @@ Public Class frm_main
         If MessageText = "version" Then
             objApp.SendAppMessage("UC", "1.0.0 0002")
         Else
-            ' The conversion below repeats cmd_new_calculate_Click step for step with renamed
-            ' variables. A change to the bit layout or padding must be made in both.
-            Dim flag, answer1, answer2, answer3, answer4, answer5, answer6 As String
+            ' The conversion below repeats cmd_new_calculate_Click step for step. A change to the
+            ' bit layout or padding must be made in both.
+            Dim flag, binary_site_code, binary_card_number, leading_parity, trailing_parity As String
             Dim Numeric_Result As Long
             Dim result As String
             Dim HexResult As String
@@ -447,54 +447,54 @@ Public Class frm_main
                     result = "Site code should be less than 255"
                     'this is for entering the site code of 0 - 255 above the 999 is not allowed 09/09/97
                 ElseIf txt_Site_code.Text = "0" Or txt_Site_code.Text = "00" Or txt_Site_code.Text = "000" Or txt_Site_code.Text = "0000" Then
-                    answer6 = "YES"
+                    flag = "YES"
                 ElseIf txt_Site_code.Text <= 0 Then
                     result = "Site code should be > than 255"
                 End If
                 If txt_card_number.Text > 65535 Then result = "Keypad Pin should be less than 65536"
             End If
             If result = "" Then
-                If answer6 = "YES" Then
-                    answer1 = "00000000"
+                If flag = "YES" Then
+                    binary_site_code = "00000000"
                 Else
-                    answer1 = DecToBin(txt_Site_code.Text, 1)
+                    binary_site_code = DecToBin(txt_Site_code.Text, 1)
                     ' this has been changed from BinTo Dec to DecToBin as it was causing the wrong binary for the 
                     ' pin.
                 End If
-                answer2 = DecToBin(txt_card_number.Text, 2)
+                binary_card_number = DecToBin(txt_card_number.Text, 2)
 
                 Dim counter As Integer
                 counter = 0
-                Dim OneCounter As Integer
-                OneCounter = 0
+                Dim OneCount As Integer
+                OneCount = 0
                 Do While counter < 8
-                    If answer1.Substring(counter, 1) = "1" Then OneCounter = OneCounter + 1
+                    If binary_site_code.Substring(counter, 1) = "1" Then OneCount = OneCount + 1
                     counter = counter + 1
                 Loop
                 counter = 0
                 Do While counter < 4
-                    If answer2.Substring(counter, 1) = "1" Then OneCounter = OneCounter + 1
+                    If binary_card_number.Substring(counter, 1) = "1" Then OneCount = OneCount + 1
                     counter = counter + 1
                 Loop
-                If OneCounter Mod 2 <> 0 Then
-                    answer4 = "1"
+                If OneCount Mod 2 <> 0 Then
+                    leading_parity = "1"
 
                 Else
-                    answer4 = "0"
+                    leading_parity = "0"
                 End If
                 counter = 4
-                OneCounter = 0
+                OneCount = 0
                 Do While counter < 16
-                    If answer2.Substring(counter, 1) = "1" Then OneCounter = OneCounter + 1
+                    If binary_card_number.Substring(counter, 1) = "1" Then OneCount = OneCount + 1
                     counter = counter + 1
 
                 Loop
-                If OneCounter Mod 2 <> 0 Then
-                    answer5 = "0"
+                If OneCount Mod 2 <> 0 Then
+                    trailing_parity = "0"
                 Else
-                    answer5 = "1"
+                    trailing_parity = "1"
                 End If
-                result = "" & answer4 + "" + answer1 + "" + answer2 + "" + answer5 + ""
+                result = "" & leading_parity + "" + binary_site_code + "" + binary_card_number + "" + trailing_parity + ""
                 Numeric_Result = BinaryToLong(result)
                 HexResult = Numeric_Result.ToString("X")
                 ' --this is the code for the fake number of 0000 which starts the number 
