@@ -163,9 +163,9 @@ Public Class frm_main
         sc.Text = ""
         cn.Text = ""
         Label6.Text = ""
-        Dim N1, N2 As String
+        Dim site_code, card_number As String
         Dim NewCard As String
-        N1 = 0
+        site_code = 0
         ' 48 is the 36-character "System.Windows.Forms.TextBox, Text: " prefix of m1.ToString plus
         ' the 12 digits of the code.
         If m1.ToString.Length <> 48 Then
@@ -202,24 +202,24 @@ Public Class frm_main
         ' the 8 site bits (9 characters with one space), and 54 starts the 16 card bits (18
         ' characters with two spaces). The trailing parity bit at 72 is not read, and BinaryToLong
         ' drops the spaces.
-        N1 = BinaryToLong(NewCard.Substring(45, 9))
-        If N1 < 100 And N1 > 9 Then
-            N1 = CStr("0" & N1 & "")
-        ElseIf N1 < 10 Then
-            N1 = CStr("00" & N1 & "")
+        site_code = BinaryToLong(NewCard.Substring(45, 9))
+        If site_code < 100 And site_code > 9 Then
+            site_code = "0" & site_code & ""
+        ElseIf site_code < 10 Then
+            site_code = "00" & site_code & ""
         End If
-        sc.Text = N1
-        N2 = BinaryToLong(NewCard.Substring(54, 18))
-        If N2 < 10000 And N2 > 999 Then
-            N2 = CStr("0" & N2 & "")
-        ElseIf N2 < 1000 And N2 > 99 Then
-            N2 = CStr("00" & N2 & "")
-        ElseIf N2 < 100 And N2 > 9 Then
-            N2 = CStr("000" & N2 & "")
-        ElseIf N2 < 10 Then
-            N2 = CStr("0000" & N2 & "")
+        sc.Text = site_code
+        card_number = BinaryToLong(NewCard.Substring(54, 18))
+        If card_number < 10000 And card_number > 999 Then
+            card_number = "0" & card_number & ""
+        ElseIf card_number < 1000 And card_number > 99 Then
+            card_number = "00" & card_number & ""
+        ElseIf card_number < 100 And card_number > 9 Then
+            card_number = "000" & card_number & ""
+        ElseIf card_number < 10 Then
+            card_number = "0000" & card_number & ""
         End If
-        cn.Text = N2
+        cn.Text = card_number
     End Sub
 
 
