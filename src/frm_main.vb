@@ -232,8 +232,6 @@ Public Class frm_main
     ''' gives 11110011.
     ''' </summary>
     Function DecToBin(ByVal d As Object, ByVal b As Object) As Object
-        'c is used for converting a decimal number to a binary number
-        Dim c As Object = ""
         Dim result As String = ""
         ' The loop below never runs for 0, so 0 starts as one digit and is padded like any other.
         If d = 0 Then result = "0"
@@ -291,8 +289,7 @@ Public Class frm_main
                 result = "0" & result & ""
             End If
         End If
-        c = result
-        Return c
+        Return result
     End Function
     ''' <summary>
     ''' Accepts up to 64 binary digits, optionally prefixed by &amp;B and containing spaces. A
